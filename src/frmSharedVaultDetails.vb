@@ -257,10 +257,11 @@ Public Class frmSharedVaultDetails
             ErrorProvider1.SetError(txtTransferAddress, "")
 
         End If
+        EntriesOK()
 
     End Sub
 
-    Private Sub rbtnFileCopy_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbtnFileCopy.CheckedChanged
+    Private Sub rbtnFileCopy_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbtnFileCopy.CheckedChanged, rbtnFTP.CheckedChanged
         If ((txtTransferAddress.Enabled) AndAlso (String.IsNullOrEmpty(txtTransferAddress.Text))) Then
             ErrorProvider1.SetError(txtTransferAddress, "Transfer address must be specified")
 
@@ -268,6 +269,7 @@ Public Class frmSharedVaultDetails
             ErrorProvider1.SetError(txtTransferAddress, "")
 
         End If
+        EntriesOK()
 
     End Sub
 
