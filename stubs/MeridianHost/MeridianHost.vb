@@ -44,10 +44,7 @@ Public Module MeridianHost
             Sub()
                 If pages.TrueForAll(Function(p) p.ValidateData()) Then pages.ForEach(Sub(p) p.ReadOnly = True)
             End Sub
-        AddHandler window.Shown, Sub()
-                                     Console.WriteLine(tabs.Bounds.ToString() & buttons.Bounds.ToString() & pages(0).Bounds.ToString() & window.ClientSize.ToString())
-                                     pages.ForEach(Sub(p) p.RaiseShown())
-                                 End Sub
+        AddHandler window.Shown, Sub() pages.ForEach(Sub(p) p.RaiseShown())
 
         window.Controls.Add(tabs)
         window.Controls.Add(buttons)
