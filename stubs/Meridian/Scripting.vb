@@ -138,15 +138,14 @@ Namespace InnoCielo.Meridian.Scripting
         ''' columns it lacks.
         ''' </summary>
         Public Sub AlterColumns(ByVal unused As Object, ByVal defs As Object(,))
-            Dim exists As Boolean = Vault.TableExists(Name)
-            Dim present As List(Of String) = If(exists, Vault.ColumnNames(Name), New List(Of String))
+            Dim present As List(Of String) = Vault.ColumnNames(Name)
             Dim toAdd As New List(Of String)
             For i As Integer = 0 To defs.GetUpperBound(1)
                 If Not present.Contains(CStr(defs(0, i)), StringComparer.OrdinalIgnoreCase) Then
                     toAdd.Add(ColumnDefinition(defs(0, i), CInt(defs(1, i)), CInt(defs(3, i))))
                 End If
             Next
-            If Not exists Then
+            If present.Count = 0 Then
                 Vault.Execute("CREATE TABLE " & BCSVault.Quote(Name) & " (" & String.Join(", ", toAdd) & ")", {})
             Else
                 For Each column As String In toAdd

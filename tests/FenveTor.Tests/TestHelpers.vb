@@ -114,7 +114,7 @@ Public Module TestHelpers
     ''' <summary>Fills the share details dialog: each pair is a control's name and its text or check.</summary>
     Public Sub Fill(ByVal dialog As Form, ByVal ParamArray values As Object())
         For i As Integer = 0 To values.Length - 1 Step 2
-            Dim control As Control = dialog.Controls.Find(CStr(values(i)), True).Single()
+            Dim control As Control = Find(Of Control)(dialog, CStr(values(i)))
             If TypeOf control Is ButtonBase AndAlso Not TypeOf control Is Button Then
                 CallByName(control, "Checked", CallType.Let, values(i + 1))
             Else
