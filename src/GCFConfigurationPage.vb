@@ -278,6 +278,7 @@ Partial Public Class GCFConfigurationPage
                 strHubName = tableThisVaultShareName.GetThisVaultShareName(Me.ExtensionHost)
             Catch ex As GCFTableNotDefinedException
                 m_bTablesHaveToBeCreated = True
+                m_bInternalUpdate = False
                 btnCreateRequiredTables.Enabled = True
                 MessageBox.Show(My.Resources.GCFConfigurationResources.PLEASE_CREATE_TABLES, My.Resources.GCFConfigurationResources.PROJECT_NAME, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Return
@@ -375,7 +376,8 @@ Partial Public Class GCFConfigurationPage
     Private Sub SetIsHub(ByVal hubsharename As String)
         Try
             If Not String.IsNullOrEmpty(hubsharename) And Not hubsharename.Equals("None") Then
-                ' Only the named row is set; other rows keep their current IsHub value.
+                ' There is one hub: IsHub is cleared where it is set, then set on the named row.
+                Me.ExtensionHost.ScriptObjects.Vault.Table("GCFShares").Update("IsHub=?", {CType(True, Object)}, "IsHub", CType(False, Object))
                 Me.ExtensionHost.ScriptObjects.Vault.Table("GCFShares").UpdateValues({"ShareName"}, {hubsharename}, {"IsHub"}, {CType(True, Object)})
             ElseIf hubsharename.Equals("None") Then
                 ' "None" clears IsHub on every row where it is set.
@@ -570,7 +572,7 @@ Partial Public Class GCFConfigurationPage
             cmbHub.Enabled = Not Me.ReadOnly AndAlso cmbHub.Items.Count > 1
             cmbThisVaultShareName.Enabled = Not Me.ReadOnly AndAlso cmbThisVaultShareName.Items.Count > 0
         End If
-        btnCreateRequiredTables.Enabled = Me.ReadOnly
+        btnCreateRequiredTables.Enabled = Not Me.ReadOnly
     End Sub
 
     Private Sub GCFConfigurationPage_ReadOnlyChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.ReadOnlyChanged

@@ -293,7 +293,7 @@ Public Class frmSharedVaultDetails
 
     Private Sub rbtnCustomComponent_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbtnCustomComponent.CheckedChanged
         txtTransferComponent.Enabled = rbtnCustomComponent.Checked()
-        If (txtTransferAddress.Enabled) Then
+        If ((txtTransferAddress.Enabled) AndAlso (String.IsNullOrEmpty(txtTransferAddress.Text))) Then
             ErrorProvider1.SetError(txtTransferAddress, "Transfer address must be specified")
 
         Else
@@ -315,9 +315,9 @@ Public Class frmSharedVaultDetails
 
     Private Sub txtWebAccessRootURL_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtWebAccessRootURL.Validating
         If (txtWebAccessRootURL.Enabled) Then
-            ' Trimming here and in the other handlers reassigns Text, which raises TextChanged
-            ' again only when trimming altered it. The second pass finds nothing to trim, so there
-            ' is no loop.
+            ' Trimming here and in the other Validating handlers reassigns Text, which raises
+            ' TextChanged only when trimming altered it. TextChanged does not trim, so there is no
+            ' loop, and spaces typed inside a name stay.
             txtWebAccessRootURL.Text = txtWebAccessRootURL.Text.Trim()
             If (txtWebAccessRootURL.Text.Length() <= 0) Then
                 ErrorProvider1.SetError(txtWebAccessRootURL, "There will be no online access to the remote vault")
@@ -335,6 +335,7 @@ Public Class frmSharedVaultDetails
     End Sub
 
     Private Sub txtVaultName_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtVaultName.Validating
+        txtVaultName.Text = txtVaultName.Text.Trim()
         VaultNameInitErrorProvider()
 
         EntriesOK()
@@ -349,8 +350,7 @@ Public Class frmSharedVaultDetails
     End Sub
 
     Private Sub VaultNameInitErrorProvider()
-        txtVaultName.Text = txtVaultName.Text.Trim()
-        If (txtVaultName.Text.Length() <= 0) Then
+        If (txtVaultName.Text.Trim().Length() <= 0) Then
             ErrorProvider1.SetError(txtVaultName, "Vault Name should be specified")
 
         Else
@@ -361,6 +361,7 @@ Public Class frmSharedVaultDetails
     End Sub
 
     Private Sub txtShareName_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtShareName.Validating
+        txtShareName.Text = txtShareName.Text.Trim()
         ShareNameInitErrorPovider()
 
         EntriesOK()
@@ -375,8 +376,7 @@ Public Class frmSharedVaultDetails
     End Sub
 
     Private Sub ShareNameInitErrorPovider()
-        txtShareName.Text = txtShareName.Text.Trim()
-        If (txtShareName.Text.Length() <= 0) Then
+        If (txtShareName.Text.Trim().Length() <= 0) Then
             ErrorProvider1.SetError(txtShareName, "Share Name should be specified")
 
         ElseIf (txtShareName.Text.Contains(";")) Then
@@ -407,6 +407,7 @@ Public Class frmSharedVaultDetails
     End Sub
 
     Private Sub txtTransferAddress_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtTransferAddress.Validating
+        txtTransferAddress.Text = txtTransferAddress.Text.Trim()
         TransferAddressInitErrorProvider()
 
         EntriesOK()
@@ -422,10 +423,9 @@ Public Class frmSharedVaultDetails
 
     Private Sub TransferAddressInitErrorProvider()
         If (txtTransferAddress.Enabled) Then
-            txtTransferAddress.Text = txtTransferAddress.Text.Trim()
             ' A transfer address is required for FileCopy, FTP and custom transfer. For HTTP the
             ' field is disabled and skipped.
-            If ((rbtnFileCopy.Checked() Or rbtnFTP.Checked() Or rbtnCustomComponent.Checked()) AndAlso (txtTransferAddress.Text.Length() <= 0)) Then
+            If ((rbtnFileCopy.Checked() Or rbtnFTP.Checked() Or rbtnCustomComponent.Checked()) AndAlso (txtTransferAddress.Text.Trim().Length() <= 0)) Then
                 ErrorProvider1.SetError(txtTransferAddress, "Transfer Address should be specified")
 
             Else

@@ -95,8 +95,8 @@ Public Module tableGCFShares
 
                 .user = out(5, 0).ToString
                 .password = PlainTextPassword(out(6, 0).ToString)
-                ' Any positive number counts as a hub, not only 1.
-                .IsHub = CInt(out(7, 0)) > 0
+                ' True, or any number other than 0, counts as a hub (CInt(True) would be -1).
+                .IsHub = CBool(out(7, 0))
                 ' The Type text is checked as well, so a value that reads as an empty string also
                 ' ends up as Meridian.
                 With out(8, 0).ToString

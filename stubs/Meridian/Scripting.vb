@@ -1,5 +1,6 @@
 ' Stand-in for the document-management host's API: the vault's scripting objects, with the
-' vault's tables kept in a SQLite database file. Booleans are stored and read back as 0 and 1.
+' vault's tables kept in a SQLite database file. Booleans are stored as 0 and 1 and read back as
+' Boolean, as the host's bool columns are.
 Imports Mono.Data.Sqlite
 
 Namespace InnoCielo.Meridian.Scripting
@@ -161,7 +162,10 @@ Namespace InnoCielo.Meridian.Scripting
                 Case 7
                     sqlType = "DATETIME"
                     empty = "'0001-01-01 00:00:00'"
-                Case 11, 3
+                Case 11
+                    sqlType = "BOOLEAN"
+                    empty = "0"
+                Case 3
                     sqlType = "INTEGER"
                     empty = "0"
             End Select

@@ -50,6 +50,7 @@ Public Class PageTests
         AddShare(host, "Alpha")
         Dim texts As New List(Of String)
         Using window As Form = ShowPage(host)
+            Click(window, "Edit")
             Click(window, "btnCreateRequiredTables", Press("OK", texts))
         End Using
         Assert.Equal({Res.DONE_CREATING_TABLES}, texts)
@@ -68,12 +69,12 @@ Public Class PageTests
         Dim texts As New List(Of String)
         Using window As Form = ShowPage(host, Press("OK", texts))
             Assert.Equal({Res.NECESSARY_TO_UPDATE_TABLES}, texts)
-            Click(window, "btnCreateRequiredTables", Press("OK"))
             Click(window, "Edit")
+            Click(window, "btnCreateRequiredTables", Press("OK"))
             Assert.False(Find(Of Button)(window, "btnNew").Enabled)
         End Using
         Dim found As Object(,) = host.ScriptObjects.Vault.Table("GCFShares").GetValues("ShareName", "Old", {"VaultName", "IsHub", "Type"})
-        Assert.Equal({"OldVault", 0L, DBNull.Value}, found.Cast(Of Object)())
+        Assert.Equal({"OldVault", False, DBNull.Value}, found.Cast(Of Object)())
     End Sub
 
     <Fact>
@@ -81,6 +82,7 @@ Public Class PageTests
         Dim host As VaultFileExtensionHost = VaultWithTables()
         Dim okStates As New List(Of Boolean)
         Dim check = Sub(dialog As Form) okStates.Add(Find(Of Button)(dialog, "OK_Button").Enabled)
+        Dim typeInto = Sub(dialog As Form, name As String, text As String) Array.ForEach(text.ToCharArray(), Sub(c) Find(Of TextBox)(dialog, name).AppendText(c))
         Using window As Form = ShowPage(host)
             Click(window, "Edit")
             Click(window, "btnNew",
@@ -93,14 +95,17 @@ Public Class PageTests
                       Fill(dialog, "txtShareName", "Alpha", "rbtnFTP", True) : check(dialog)
                       Fill(dialog, "rbtnHttp", True) : check(dialog)
                       Fill(dialog, "rbtnFTP", True) : check(dialog)
-                      Fill(dialog, "txtTransferAddress", "ftp://localhost/in") : check(dialog)
+                      Fill(dialog, "txtTransferAddress", "ftp://localhost") : check(dialog)
+                      typeInto(dialog, "txtShareName", " One") : typeInto(dialog, "txtVaultName", " Two") : typeInto(dialog, "txtTransferAddress", "/GCF in")
+                      Fill(dialog, "rbtnCustomComponent", True, "txtTransferComponent", "Copier") : check(dialog)
+                      Fill(dialog, "rbtnFTP", True) : check(dialog)
                       Find(Of Button)(dialog, "OK_Button").PerformClick()
                   End Sub)
-            Assert.Equal({True, False, False, False, True, False, True}, okStates)
-            Assert.Equal("Alpha", Find(Of ListView)(window, "lvSharedVaults").Items.Cast(Of ListViewItem)().Single().Text)
+            Assert.Equal({True, False, False, False, True, False, True, True, True}, okStates)
+            Assert.Equal("Alpha One", Find(Of ListView)(window, "lvSharedVaults").Items.Cast(Of ListViewItem)().Single().Text)
         End Using
         Dim row As Object(,) = Rows(host, "GCFShares")
-        Assert.Equal({"Alpha", "http://localhost/alpha", "ftp://localhost/in", "FTP", "alice", EncodedPassword("secret"), "AlphaVault", 0L, 1L}, row.Cast(Of Object)())
+        Assert.Equal({"Alpha One", "http://localhost/alpha", "ftp://localhost/GCF in", "FTP", "alice", EncodedPassword("secret"), "AlphaVault Two", False, 1L}, row.Cast(Of Object)())
         Assert.NotEqual("secret", row(5, 0))
     End Sub
 
@@ -148,10 +153,15 @@ Public Class PageTests
             Assert.Equal(0, Rows(host, "ThisVaultShareName").GetLength(1))
 
             Find(Of ComboBox)(window, "cmbThisVaultShareName").SelectedItem = "Alpha"
-            Find(Of ComboBox)(window, "cmbHub").SelectedItem = "Beta"
+            Find(Of ComboBox)(window, "cmbHub").SelectedItem = "Alpha"
             Click(window, "Apply")
             Assert.True(page.ReadOnly)
             Assert.Equal({"Alpha"}, Rows(host, "ThisVaultShareName").Cast(Of Object)())
+            Assert.Equal("Alpha", tableGCFShares.GetHubShare(host))
+
+            Click(window, "Edit")
+            Find(Of ComboBox)(window, "cmbHub").SelectedItem = "Beta"
+            Click(window, "Apply")
             Assert.Equal("Beta", tableGCFShares.GetHubShare(host))
 
             Click(window, "Edit")
@@ -169,9 +179,9 @@ Public Class PageTests
         Using window As Form = ShowPage(host)
             Dim list As ListView = Find(Of ListView)(window, "lvSharedVaults")
             list.Items(1).Selected = True
-            Assert.Equal({False, False, False, False}, {"btnNew", "btnEdit", "btnDelete"}.Select(Function(n) Find(Of Button)(window, n).Enabled).Concat({Find(Of ComboBox)(window, "cmbHub").Enabled}))
+            Assert.Equal({False, False, False, False, False}, {"btnNew", "btnEdit", "btnDelete", "btnCreateRequiredTables"}.Select(Function(n) Find(Of Button)(window, n).Enabled).Concat({Find(Of ComboBox)(window, "cmbHub").Enabled}))
             Click(window, "Edit")
-            Assert.Equal({True, True, True, True}, {"btnNew", "btnEdit", "btnDelete"}.Select(Function(n) Find(Of Button)(window, n).Enabled).Concat({Find(Of ComboBox)(window, "cmbHub").Enabled}))
+            Assert.Equal({True, True, True, True, True}, {"btnNew", "btnEdit", "btnDelete", "btnCreateRequiredTables"}.Select(Function(n) Find(Of Button)(window, n).Enabled).Concat({Find(Of ComboBox)(window, "cmbHub").Enabled}))
         End Using
     End Sub
 
