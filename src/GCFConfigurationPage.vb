@@ -225,8 +225,8 @@ Partial Public Class GCFConfigurationPage
                     If newDlg.doConfigureWebPortal Then
                         ' This registers this vault's share, not the new one, on the new share's
                         ' portal, using the new share's address and credentials.
-                        Dim loctedHubName As String = tableThisVaultShareName.GetThisVaultShareName(Me.ExtensionHost)
-                        SaveSettingsToPortalTable(loctedHubName, newDlg.entry.url, newDlg.entry.UserName, newDlg.entry.UserPassword)
+                        Dim thisVaultShareName As String = tableThisVaultShareName.GetThisVaultShareName(Me.ExtensionHost)
+                        SaveSettingsToPortalTable(thisVaultShareName, newDlg.entry.url, newDlg.entry.UserName, newDlg.entry.UserPassword)
                     End If
 
                 End If
@@ -273,9 +273,9 @@ Partial Public Class GCFConfigurationPage
 
             m_bPopulated = True
 
-            Dim strHubName As String
+            Dim strThisVaultShareName As String
             Try
-                strHubName = tableThisVaultShareName.GetThisVaultShareName(Me.ExtensionHost)
+                strThisVaultShareName = tableThisVaultShareName.GetThisVaultShareName(Me.ExtensionHost)
             Catch ex As GCFTableNotDefinedException
                 m_bTablesHaveToBeCreated = True
                 m_bInternalUpdate = False
@@ -285,8 +285,8 @@ Partial Public Class GCFConfigurationPage
             End Try
             ' Items were just cleared, so this cannot select anything yet; the loop selects the
             ' name again when it reaches the matching row.
-            cmbThisVaultShareName.Text = strHubName
-            cmbThisVaultShareName.SelectedItem = strHubName
+            cmbThisVaultShareName.Text = strThisVaultShareName
+            cmbThisVaultShareName.SelectedItem = strThisVaultShareName
             Try
                 ' "None" is always the first hub entry and stays selected unless a row has IsHub
                 ' set. If several rows have IsHub set, the last one read wins.
@@ -321,7 +321,7 @@ Partial Public Class GCFConfigurationPage
                         Dim strVaultName As String = values(6, i)   'values(6,i) = Me.ExtensionHost.ScriptObjects.Vault.Table("GCFShares").GetValue("VaultName") 
                         ' The comparison ignores case; the matching row is shown checked as this
                         ' vault's own share.
-                        If String.Compare(name, strHubName, True) = 0 Then
+                        If String.Compare(name, strThisVaultShareName, True) = 0 Then
 
                             AddSharedVaultToListView(name, strUrl, strVaultName, True)
                             cmbThisVaultShareName.Text = name
@@ -482,11 +482,11 @@ Partial Public Class GCFConfigurationPage
                 ' share details.
                 If (ShareType And tableGCFShares.GcfShareType.PortalConfigure) _
                     = tableGCFShares.GcfShareType.PortalConfigure Then
-                    Dim LocalAccess As Object = values(1, i)
-                    Dim TrasfAddress As Object = values(4, i)
+                    Dim RemoteAccess As Object = values(1, i)
+                    Dim shareuser As Object = values(4, i)
                     Dim sharepassword As String = modPassword.PlainTextPassword(values(5, i))
 
-                    SaveSettingsToPortalTable(localsharename, LocalAccess, TrasfAddress, sharepassword)
+                    SaveSettingsToPortalTable(localsharename, RemoteAccess, shareuser, sharepassword)
 
                 End If
             Next
