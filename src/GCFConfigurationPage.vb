@@ -545,7 +545,7 @@ Partial Public Class GCFConfigurationPage
                 Dim values As Array = CType(Me.ExtensionHost.ScriptObjects.Vault.Table("GCFShares"), BCSQuery).GetValues("ShareName", ShareName)
                 Dim msg As String = String.Format(My.Resources.GCFConfigurationResources.ENTRY_WILL_BE_DELETED, ShareName)
 
-                If MsgBoxResult.Ok = MsgBox(msg, CType(MsgBoxStyle.OkCancel Or MsgBoxStyle.Question, MsgBoxStyle), My.Resources.GCFConfigurationResources.STR_DELETE_SHARED_VAULT) Then
+                If MsgBoxResult.Ok = MsgBox(msg, MsgBoxStyle.OkCancel Or MsgBoxStyle.Question, My.Resources.GCFConfigurationResources.STR_DELETE_SHARED_VAULT) Then
                     Me.ExtensionHost.ScriptObjects.Vault.Table("GCFShares").DeleteValues("ShareName", ShareName)
                     PopulateListView()
                 End If
