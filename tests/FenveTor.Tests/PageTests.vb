@@ -2,7 +2,7 @@ Imports FenveTor.InnoCielo.Meridian.Design
 Imports FenveTor.InnoCielo.Meridian.Extensions
 Imports Res = FenveTor.My.Resources.GCFConfigurationResources
 
-''' <summary>The configuration page's jobs, driven through the host program's window.</summary>
+''' <summary>The configuration page and its dialogs, driven through the host program's window.</summary>
 Public Class PageTests
 
     <Fact>
