@@ -179,9 +179,10 @@ Public Class PageTests
         Using window As Form = ShowPage(host)
             Dim list As ListView = Find(Of ListView)(window, "lvSharedVaults")
             list.Items(1).Selected = True
-            Assert.Equal({False, False, False, False, False}, {"btnNew", "btnEdit", "btnDelete", "btnCreateRequiredTables"}.Select(Function(n) Find(Of Button)(window, n).Enabled).Concat({Find(Of ComboBox)(window, "cmbHub").Enabled}))
+            Dim enabled = Function() {"btnNew", "btnEdit", "btnDelete", "btnCreateRequiredTables"}.Select(Function(n) Find(Of Button)(window, n).Enabled).Concat({Find(Of ComboBox)(window, "cmbHub").Enabled})
+            Assert.Equal({False, False, False, False, False}, enabled())
             Click(window, "Edit")
-            Assert.Equal({True, True, True, True, True}, {"btnNew", "btnEdit", "btnDelete", "btnCreateRequiredTables"}.Select(Function(n) Find(Of Button)(window, n).Enabled).Concat({Find(Of ComboBox)(window, "cmbHub").Enabled}))
+            Assert.Equal({True, True, True, True, True}, enabled())
         End Using
     End Sub
 
